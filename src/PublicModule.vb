@@ -224,9 +224,9 @@ Module PublicModule
 
             da.Fill(ds, "MaxLevel")
             If ds.Tables("MaxLevel").Rows.Count <> 0 Then
-                ' Row 0 holds the MAX aggregate, and its string form is converted implicitly to
-                ' Integer.
-                maxLevel = ds.Tables("MaxLevel").Rows(0).Item(0).ToString
+                ' Row 0 holds the MAX aggregate; Val turns its string form into a number, and the
+                ' empty string of an empty table into 0.
+                maxLevel = Val(ds.Tables("MaxLevel").Rows(0).Item(0).ToString)
             Else
                 maxLevel = 0
             End If

@@ -93,11 +93,13 @@ Public Class FrmDisplayPic
     End Sub
 
     Private Sub cmdTurnClockwise_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdTurnClockwise.Click
-
+        Me.PictureBox.Image.RotateFlip(RotateFlipType.Rotate90FlipNone)
+        Me.PictureBox.Refresh()
     End Sub
 
     Private Sub cmdTurnAntiClockwise_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdTurnAntiClockwise.Click
-        Me.PictureBox.Image.RotateFlip(RotateFlipType.Rotate90FlipNone)
+        Me.PictureBox.Image.RotateFlip(RotateFlipType.Rotate270FlipNone)
+        Me.PictureBox.Refresh()
     End Sub
 
     Private Sub cmdPrevious_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrevious.Click

@@ -152,8 +152,8 @@ Public Class FrmMain
         Dim bmp As Bitmap
         If FilePath Like "::*" Then
             Dim converter As New IconConverter
-            myImg = Image.FromFile(Application.StartupPath & _
-                         "\config\notImage.jpg")
+            myImg = Image.FromFile(Replace(Application.StartupPath & _
+                         "\config\notImage.jpg", "\", IO.Path.DirectorySeparatorChar))
             bmp = New Bitmap(myImg, IconWidth, IconHeight)
 
             Return bmp
@@ -177,7 +177,7 @@ Public Class FrmMain
         Dim filename As String
         Dim myEnum As IEnumerator
         Dim fileList(), filenames, specialFolderNames As String
-        Dim checkedIDsArray As List(Of Integer)
+        Dim checkedIDsArray As New List(Of Integer)
         Dim i, tmpInt As Integer
         Dim pathName As String
 
@@ -431,7 +431,7 @@ Public Class FrmMain
                         Me.ListViewFiles.Items.Item(i).Tag = fileID & " Image"
                         i += 1
                     Else
-                        myImg = Image.FromFile("c:\VisualStudioProjects\docProfiling\docProfiling\images\notImage.jpg")
+                        myImg = Image.FromFile(Replace(Application.StartupPath & "\config\notImage.jpg", "\", IO.Path.DirectorySeparatorChar))
                         MyImgList.Images.Add(filename, myImg)
                         Me.ListViewFiles.Items.Add(filename, i)
                         Me.ListViewFiles.Items.Item(i).Tag = fileID & " Not Image"

@@ -57,6 +57,10 @@ Module Runner
         Loop
     End Sub
 
+    Public Function Saw(ByVal text As String) As Boolean
+        Return Said.Any(Function(m) m.Contains(text))
+    End Function
+
     Public Sub Check(ByVal condition As Boolean, ByVal what As String)
         If Not condition Then Throw New Exception(what & " | said: " & String.Join(" / ", Said))
     End Sub
@@ -65,7 +69,41 @@ Module Runner
     ''' Rows of the program's database for a query, through the program's own ExecuteQuery.
     ''' </summary>
     Public Function Rows(ByVal sql As String) As DataRowCollection
+        If ds.Tables.Contains("testRows") Then ds.Tables.Remove("testRows")
         Check(ExecuteQuery("testRows", sql), "query failed: " & sql)
         Return ds.Tables("testRows").Rows
+    End Function
+    ''' <summary>
+    ''' FrmMain as the program shows it, made by My.Forms.
+    ''' </summary>
+    Public Function ShownMain() As FrmMain
+        If Not My.Forms.FrmMain.Visible Then My.Forms.FrmMain.Show() : Pump()
+        Return My.Forms.FrmMain
+    End Function
+
+    ''' <summary>
+    ''' Adds a label with cmdAddAsChild, under parent or, answering Yes, at the top.
+    ''' </summary>
+    Public Function AddLabel(ByVal text As String, ByVal parent As TreeNode) As TreeNode
+        Dim f As FrmMain = ShownMain()
+        f.TreeView.SelectedNode = parent
+        f.txtLabel.Text = text
+        If parent Is Nothing Then Answers.Enqueue("Yes")
+        f.cmdAddAsChild.PerformClick()
+        Return If(parent Is Nothing, f.TreeView.Nodes(f.TreeView.Nodes.Count - 1), parent.LastNode)
+    End Function
+
+    ''' <summary>
+    ''' A folder with a text file, a picture and a subfolder holding another text file.
+    ''' </summary>
+    Public Function MakeFolder() As String
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "labeltest" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(folder, "sub"))
+        IO.File.WriteAllText(IO.Path.Combine(folder, "a.txt"), "a")
+        IO.File.WriteAllText(IO.Path.Combine(folder, "sub", "c.txt"), "c")
+        Dim picture As New Bitmap(40, 20)
+        Graphics.FromImage(picture).FillRectangle(Brushes.Red, 0, 0, 20, 10)
+        picture.Save(IO.Path.Combine(folder, "b.png"), Imaging.ImageFormat.Png)
+        Return folder
     End Function
 End Module

@@ -94,6 +94,20 @@ Module Runner
     End Function
 
     ''' <summary>
+    ''' FrmMain listing the files of a new label that holds a picture, the picture selected.
+    ''' </summary>
+    Public Function ListedPicture(ByVal text As String) As FrmMain
+        Dim f As FrmMain = ShownMain()
+        Dim label As TreeNode = AddLabel(text, Nothing)
+        applyLabelsToFile(IO.Path.Combine(MakeFolder(), "b.png"), label.Tag)
+        f.TreeView.SelectedNode = label
+        Answers.Enqueue("Yes")
+        f.cmdViewFiles.PerformClick()
+        f.ListViewFiles.Items(0).Selected = True
+        Return f
+    End Function
+
+    ''' <summary>
     ''' A folder with a text file, a picture and a subfolder holding another text file.
     ''' </summary>
     Public Function MakeFolder() As String

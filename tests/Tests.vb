@@ -134,14 +134,7 @@ Public Class Tests
     End Sub
 
     Public Shared Sub Job10_PreviewAndBack()
-        Dim f As FrmMain = ShownMain()
-        Dim label As TreeNode = AddLabel("Previewed", Nothing)
-        Dim folder As String = MakeFolder()
-        applyLabelsToFile(IO.Path.Combine(folder, "b.png"), label.Tag)
-        f.TreeView.SelectedNode = label
-        Answers.Enqueue("Yes")
-        f.cmdViewFiles.PerformClick()
-        f.ListViewFiles.Items(0).Selected = True
+        Dim f As FrmMain = ListedPicture("Previewed")
         f.cmdOpen.PerformClick()
         Check(f.PictureBoxLabel.Visible And f.PictureBoxLabel.Image IsNot Nothing, "picture shown")
         f.cmdBack.PerformClick()
@@ -151,14 +144,7 @@ Public Class Tests
     End Sub
 
     Public Shared Sub Job11_PictureWindow()
-        Dim f As FrmMain = ShownMain()
-        Dim label As TreeNode = AddLabel("Pictured", Nothing)
-        Dim folder As String = MakeFolder()
-        applyLabelsToFile(IO.Path.Combine(folder, "b.png"), label.Tag)
-        f.TreeView.SelectedNode = label
-        Answers.Enqueue("Yes")
-        f.cmdViewFiles.PerformClick()
-        f.ListViewFiles.Items(0).Selected = True
+        Dim f As FrmMain = ListedPicture("Pictured")
         f.cmdOpenInForm.PerformClick()
         Dim pic As FrmDisplayPic = Application.OpenForms.OfType(Of FrmDisplayPic)().Last()
         Dim box As PictureBox = pic.PictureBox

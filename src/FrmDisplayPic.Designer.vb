@@ -55,7 +55,7 @@ Partial Class FrmDisplayPic
         Me.cmdTurnAntiClockwise.TabIndex = 44
         Me.cmdTurnAntiClockwise.Text = "Turn Anti Clockwise"
         Me.cmdTurnAntiClockwise.UseVisualStyleBackColor = True
-        Me.cmdTurnAntiClockwise.Visible = True
+        Me.cmdTurnAntiClockwise.Visible = False
         '
         'cmdTurnClockwise
         '
@@ -65,7 +65,7 @@ Partial Class FrmDisplayPic
         Me.cmdTurnClockwise.TabIndex = 43
         Me.cmdTurnClockwise.Text = "Turn Clockwise"
         Me.cmdTurnClockwise.UseVisualStyleBackColor = True
-        Me.cmdTurnClockwise.Visible = True
+        Me.cmdTurnClockwise.Visible = False
         '
         'cmdNext
         '

@@ -24,6 +24,9 @@ Module Runner
                 failed += 1
                 Console.WriteLine("FAIL " & test.Name & ": " & ex.InnerException.ToString())
             End Try
+            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                f.Close()
+            Next
         Next
         Console.WriteLine(passed & " passed, " & failed & " failed")
         Environment.Exit(If(failed > 0, 1, 0))

@@ -118,6 +118,14 @@ Public Class Tests
         Check(Saw(IO.Path.Combine(folder, "sub")) And Saw("successfully tagged"), "reported")
     End Sub
 
+    Public Shared Sub Apply_ToAFileOfTheLabelsList()
+        Dim f As FrmMain = ListedPicture("Listed")
+        Dim other As TreeNode = AddLabel("Relabelled", Nothing)
+        f.TreeView.SelectedNode = other
+        f.cmdApply.PerformClick()
+        Check(Rows("select * from FileNode where nodeID = " & other.Tag).Count = 1, "the listed file linked to the other label")
+    End Sub
+
     Public Shared Sub Job09_ViewFilesOfALabel()
         Dim f As FrmMain = ShownMain()
         Dim label As TreeNode = AddLabel("Viewed", Nothing)
@@ -151,10 +159,12 @@ Public Class Tests
         Dim width As Integer = box.Image.Width
         pic.cmdZoomIn.PerformClick()
         Check(box.Image.Width > width, "zoomed in")
-        pic.cmdTurnClockwise.PerformClick()
+        ' The turn buttons are hidden in the designer: their handlers are called as a click would.
+        Dim turn = Sub(handler As String) GetType(FrmDisplayPic).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pic, New Object() {Nothing, Nothing})
+        turn("cmdTurnClockwise_Click")
         Dim turned As Bitmap = box.Image
         Check(turned.GetPixel(turned.Width * 3 / 4, turned.Height / 4).R > 200, "turned clockwise: the red corner at the top right")
-        pic.cmdTurnAntiClockwise.PerformClick()
+        turn("cmdTurnAntiClockwise_Click")
         turned = box.Image
         Check(turned.GetPixel(turned.Width / 4, turned.Height / 4).R > 200, "turned anticlockwise: the red corner back at the top left")
         pic.Close()

@@ -33,7 +33,7 @@ Module Runner
     End Sub
 
     Private Sub Clicker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Clicker.Tick
-        For Each f As Form In Application.OpenForms
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().OrderBy(Function(x) x.GetType().Name <> "MessageBoxForm").ToArray()
             If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
                 Said.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 Dim wanted As String = If(Answers.Count > 0, Answers.Dequeue(), "OK")

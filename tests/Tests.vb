@@ -3,8 +3,11 @@ Public Class Tests
 
     Public Shared Sub Job01_StartWithTrialCheck()
         My.Settings.InstallationDate = "01.01.1980"
+        My.Settings.Save()
         Check(ReadUsageFromFile(), "a first run passes")
-        Check(CDate(My.Settings.InstallationDate) = Today, "first run stores today")
+        GetType(ApplicationServices.WindowsFormsApplicationBase).GetMethod("OnShutdown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(My.Application, Nothing)
+        My.Settings.Reload()
+        Check(CDate(My.Settings.InstallationDate) = Today, "first run stores today, kept after the program ends")
         Check(Saw("noch 30 Tage"), "days-left message")
         My.Settings.InstallationDate = CStr(Today.AddDays(-31))
         Said.Clear()

@@ -7,11 +7,23 @@ Namespace My
 
         Private Shared defaultInstance As MySettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New MySettings), MySettings)
 
+        Private Shared addedHandler As Boolean
+
+        ' My.Application's SaveMySettingsOnExit is honoured here: the settings are saved when the
+        ' program shuts down.
         Public Shared ReadOnly Property [Default]() As MySettings
             Get
+                If Not addedHandler Then
+                    addedHandler = True
+                    AddHandler My.Application.Shutdown, AddressOf AutoSaveSettings
+                End If
                 Return defaultInstance
             End Get
         End Property
+
+        Private Shared Sub AutoSaveSettings(ByVal sender As Object, ByVal e As EventArgs)
+            If My.Application.SaveMySettingsOnExit Then My.Settings.Save()
+        End Sub
 
         <Global.System.Configuration.UserScopedSettingAttribute(), _
          Global.System.Configuration.DefaultSettingValueAttribute("01.01.1980")> _

@@ -76,6 +76,14 @@ Module Runner
         Check(ExecuteQuery("testRows", sql), "query failed: " & sql)
         Return ds.Tables("testRows").Rows
     End Function
+
+    ''' <summary>
+    ''' Calls a method that the target does not make public, as its event or a hidden button would.
+    ''' </summary>
+    Public Sub CallHidden(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object)
+        target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
+    End Sub
+
     ''' <summary>
     ''' FrmMain as the program shows it, made by My.Forms.
     ''' </summary>

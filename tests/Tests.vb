@@ -5,7 +5,7 @@ Public Class Tests
         My.Settings.InstallationDate = "01.01.1980"
         My.Settings.Save()
         Check(ReadUsageFromFile(), "a first run passes")
-        GetType(ApplicationServices.WindowsFormsApplicationBase).GetMethod("OnShutdown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(My.Application, Nothing)
+        CallHidden(My.Application, "OnShutdown")
         My.Settings.Reload()
         Check(CDate(My.Settings.InstallationDate) = Today, "first run stores today, kept after the program ends")
         Check(Saw("noch 30 Tage"), "days-left message")
@@ -163,11 +163,10 @@ Public Class Tests
         pic.cmdZoomIn.PerformClick()
         Check(box.Image.Width > width, "zoomed in")
         ' The turn buttons are hidden in the designer: their handlers are called as a click would.
-        Dim turn = Sub(handler As String) GetType(FrmDisplayPic).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pic, New Object() {Nothing, Nothing})
-        turn("cmdTurnClockwise_Click")
+        CallHidden(pic, "cmdTurnClockwise_Click", Nothing, Nothing)
         Dim turned As Bitmap = box.Image
         Check(turned.GetPixel(turned.Width * 3 / 4, turned.Height / 4).R > 200, "turned clockwise: the red corner at the top right")
-        turn("cmdTurnAntiClockwise_Click")
+        CallHidden(pic, "cmdTurnAntiClockwise_Click", Nothing, Nothing)
         turned = box.Image
         Check(turned.GetPixel(turned.Width / 4, turned.Height / 4).R > 200, "turned anticlockwise: the red corner back at the top left")
         pic.Close()
@@ -185,7 +184,7 @@ Public Class Tests
         Check(f.dgLabels.Rows.Count = 1 AndAlso f.dgLabels.Rows(0).Cells("Komplettpfad").Value = "Files -> Tagged", "labels listed")
         f.dgLabels.CurrentCell = f.dgLabels.Rows(0).Cells("Label")
         Answers.Enqueue("Yes")
-        GetType(FrmMain).GetMethod("cmdDeleteTag_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {Nothing, Nothing})
+        CallHidden(f, "cmdDeleteTag_Click", Nothing, Nothing)
         Check(f.dgLabels.Rows.Count = 0, "link removed")
     End Sub
 
@@ -195,7 +194,7 @@ Public Class Tests
         f.FileView1.CurrentFolder = folder
         Dim item As ListViewItem = f.FileView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "sub")
         item.Selected = True
-        f.FileView1.GetType().GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.FileView1, New Object() {EventArgs.Empty})
+        CallHidden(f.FileView1, "OnDoubleClick", EventArgs.Empty)
         Check(f.FileView1.CurrentFolder = IO.Path.Combine(folder, "sub"), "folder opened")
         f.cmdBackwards.PerformClick()
         Check(f.FileView1.CurrentFolder = folder, "history back")
@@ -239,10 +238,9 @@ Public Class Tests
 
     Public Shared Sub Job15_Hints()
         Dim f As FrmMain = ShownMain()
-        Dim hover As Reflection.MethodInfo = GetType(Control).GetMethod("OnMouseHover", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        hover.Invoke(f.cmdTree, New Object() {EventArgs.Empty})
+        CallHidden(f.cmdTree, "OnMouseHover", EventArgs.Empty)
         Check(f.txtHinweis.Text = "Refresh", "hint shown")
-        GetType(Control).GetMethod("OnMouseLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.cmdTree, New Object() {EventArgs.Empty})
+        CallHidden(f.cmdTree, "OnMouseLeave", EventArgs.Empty)
         Check(f.txtHinweis.Text = "", "hint cleared")
     End Sub
 

@@ -518,7 +518,7 @@ Public Class FrmMain
     ''' 731 client height and 8-pixel frames gives title 23, and then FileView1 height is
     ''' 770-15-56-15-244-23 = 417.
     ''' </summary>
-    Private Sub FrmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub FrmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize, MyBase.Load
 
         Dim framewidth As Integer = (Me.Width - Me.ClientSize.Width) / 2
         Dim title As Integer = Me.Height - Me.ClientSize.Height - 2 * framewidth
@@ -532,7 +532,7 @@ Public Class FrmMain
         Me.FileView1.Width = Me.Width - 50 - Me.FileView1.Left
         Me.txtCurrentFolderPath.Width = Me.FileView1.Width
         Me.ListViewFiles.Width = Me.FileView1.Width
-        Me.GBFolderViewButtons.Top = Me.Top + Me.FileView1.Top + Me.FileView1.Height + 10
+        Me.GBFolderViewButtons.Top = Me.FileView1.Top + Me.FileView1.Height + 10
         Me.GBFolderViewButtons.Left = Me.FileView1.Left + Me.FileView1.Width - Me.GBFolderViewButtons.Width
         Me.TreeView.Height = Me.FileView1.Height
 

@@ -146,6 +146,7 @@ Public Class Tests
 
     Public Shared Sub Job10_PreviewAndBack()
         Dim f As FrmMain = ListedPicture("Previewed")
+        Check(f.ClientRectangle.Contains(f.GBFolderViewButtons.Bounds), "buttons inside the window")
         f.cmdOpen.PerformClick()
         Check(f.PictureBoxLabel.Visible And f.PictureBoxLabel.Image IsNot Nothing, "picture shown")
         f.cmdBack.PerformClick()

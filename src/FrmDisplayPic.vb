@@ -1,7 +1,8 @@
 ' Shows one image from the file list in FrmMain and lets the user zoom it or step through that
 ' list by index. FrmMain.imgOriginal holds the full image: Previous and Next reload it from the
-' list item's text, and zooming always resamples from it. currentImageWidth and currentImageHeight
-' track the zoomed size, and Resize resets them to the displayed bitmap's size.
+' list item's text (the placeholder for an item tagged " Not Image"), and zooming always
+' resamples from it. currentImageWidth and currentImageHeight track the zoomed size, and Resize
+' resets them to the displayed bitmap's size.
 Public Class FrmDisplayPic
 
     ''' <summary>
@@ -106,7 +107,7 @@ Public Class FrmDisplayPic
         ' At index 0 nothing happens, and there is no wrap-around.
         If Me.currentPicIndex <> 0 Then
             currentPicIndex = currentPicIndex - 1
-            Dim file As String = FrmMain.ListViewFiles.Items(currentPicIndex).Text
+            Dim file As String = If(FrmMain.ListViewFiles.Items(currentPicIndex).Tag Like "*Not Image", Replace(Application.StartupPath & "\config\notImage.jpg", "\", IO.Path.DirectorySeparatorChar), FrmMain.ListViewFiles.Items(currentPicIndex).Text)
             FrmMain.imgOriginal = Image.FromFile(file)
             Dim _bmp As Bitmap
             ' The copy is scaled to the box's current size, not to the image's proportions.
@@ -120,7 +121,7 @@ Public Class FrmDisplayPic
         ' At the last item nothing happens, and there is no wrap-around.
         If currentPicIndex <> FrmMain.ListViewFiles.Items.Count - 1 Then
             currentPicIndex = currentPicIndex + 1
-            Dim file As String = FrmMain.ListViewFiles.Items(currentPicIndex).Text
+            Dim file As String = If(FrmMain.ListViewFiles.Items(currentPicIndex).Tag Like "*Not Image", Replace(Application.StartupPath & "\config\notImage.jpg", "\", IO.Path.DirectorySeparatorChar), FrmMain.ListViewFiles.Items(currentPicIndex).Text)
             FrmMain.imgOriginal = Image.FromFile(file)
             Dim _bmp As Bitmap
             _bmp = New Bitmap(FrmMain.imgOriginal, PictureBox.Size)

@@ -105,12 +105,14 @@ Module Runner
     End Function
 
     ''' <summary>
-    ''' FrmMain listing the files of a new label that holds a picture, the picture selected.
+    ''' FrmMain listing the files of a new label that holds a picture and a text file, the picture selected.
     ''' </summary>
     Public Function ListedPicture(ByVal text As String) As FrmMain
         Dim f As FrmMain = ShownMain()
         Dim label As TreeNode = AddLabel(text, Nothing)
-        applyLabelsToFile(IO.Path.Combine(MakeFolder(), "b.png"), label.Tag)
+        Dim folder As String = MakeFolder()
+        applyLabelsToFile(IO.Path.Combine(folder, "b.png"), label.Tag)
+        applyLabelsToFile(IO.Path.Combine(folder, "a.txt"), label.Tag)
         f.TreeView.SelectedNode = label
         Answers.Enqueue("Yes")
         f.cmdViewFiles.PerformClick()

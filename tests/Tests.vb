@@ -170,6 +170,10 @@ Public Class Tests
         CallHidden(pic, "cmdTurnAntiClockwise_Click", Nothing, Nothing)
         turned = box.Image
         Check(turned.GetPixel(turned.Width / 4, turned.Height / 4).R > 200, "turned anticlockwise: the red corner back at the top left")
+        pic.cmdNext.PerformClick()
+        Check(box.Image IsNot Nothing And f.imgOriginal.Width = 64, "next: the text file shown with the placeholder")
+        pic.cmdPrevious.PerformClick()
+        Check(f.imgOriginal.Width = 40, "previous: the picture again")
         pic.Close()
         f.cmdBack.PerformClick()
     End Sub

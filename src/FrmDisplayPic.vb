@@ -103,11 +103,23 @@ Public Class FrmDisplayPic
         Me.PictureBox.Refresh()
     End Sub
 
+    ''' <summary>
+    ''' The file that Previous and Next show for a list item: the placeholder for an item tagged
+    ''' " Not Image", as fillListView shows it, else the item's own path.
+    ''' </summary>
+    Function fileOfListItem(ByVal index As Integer) As String
+        Dim item As ListViewItem = FrmMain.ListViewFiles.Items(index)
+        If item.Tag Like "*Not Image" Then
+            Return Replace(Application.StartupPath & "\config\notImage.jpg", "\", IO.Path.DirectorySeparatorChar)
+        End If
+        Return item.Text
+    End Function
+
     Private Sub cmdPrevious_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrevious.Click
         ' At index 0 nothing happens, and there is no wrap-around.
         If Me.currentPicIndex <> 0 Then
             currentPicIndex = currentPicIndex - 1
-            Dim file As String = If(FrmMain.ListViewFiles.Items(currentPicIndex).Tag Like "*Not Image", Replace(Application.StartupPath & "\config\notImage.jpg", "\", IO.Path.DirectorySeparatorChar), FrmMain.ListViewFiles.Items(currentPicIndex).Text)
+            Dim file As String = fileOfListItem(currentPicIndex)
             FrmMain.imgOriginal = Image.FromFile(file)
             Dim _bmp As Bitmap
             ' The copy is scaled to the box's current size, not to the image's proportions.
@@ -121,7 +133,7 @@ Public Class FrmDisplayPic
         ' At the last item nothing happens, and there is no wrap-around.
         If currentPicIndex <> FrmMain.ListViewFiles.Items.Count - 1 Then
             currentPicIndex = currentPicIndex + 1
-            Dim file As String = If(FrmMain.ListViewFiles.Items(currentPicIndex).Tag Like "*Not Image", Replace(Application.StartupPath & "\config\notImage.jpg", "\", IO.Path.DirectorySeparatorChar), FrmMain.ListViewFiles.Items(currentPicIndex).Text)
+            Dim file As String = fileOfListItem(currentPicIndex)
             FrmMain.imgOriginal = Image.FromFile(file)
             Dim _bmp As Bitmap
             _bmp = New Bitmap(FrmMain.imgOriginal, PictureBox.Size)

@@ -16,7 +16,7 @@ Public Class FrmDefineLabels
         Dim results As Microsoft.VisualBasic.MsgBoxResult
         If Not TreeView.SelectedNode Is Nothing Then
             ParentNode = TreeView.SelectedNode
-            nParentLevel = TreeView.SelectedNode.Tag
+            nParentLevel = If(TreeView.SelectedNode.Tag, "-1")
         Else
             ' Only Yes continues; No or Cancel changes neither tree nor database.
             results = MsgBox("You have not selected any node." & vbNewLine & "Do you want to add a top level node ?", MsgBoxStyle.YesNoCancel)
@@ -43,7 +43,7 @@ Public Class FrmDefineLabels
         myLevel = txtLabel.Text
         nIndex = ParentNode.Nodes.Count
 
-        Me.Tag = ds.Tables("maxNodeID").Rows(0).Item(0).ToString
+        Me.Tag = Val(ds.Tables("maxNodeID").Rows(0).Item(0).ToString)
         NewNode.Tag = CStr(CInt(Me.Tag + 1))
         NewNode.Text = myLevel
         ParentNode.Nodes.Add(NewNode)

@@ -1,8 +1,8 @@
 ' Shows one image from the file list in FrmMain and lets the user zoom it or step through that
 ' list by index. FrmMain.imgOriginal holds the full image: Previous and Next reload it from the
 ' list item's text (the placeholder for an item tagged " Not Image"), and zooming always
-' resamples from it. currentImageWidth and currentImageHeight track the zoomed size, and Resize
-' resets them to the displayed bitmap's size.
+' resamples from it. currentImageWidth and currentImageHeight track the zoomed size, Resize
+' resets them to the displayed bitmap's size, and Previous and Next clear them.
 Public Class FrmDisplayPic
 
     ''' <summary>
@@ -120,12 +120,15 @@ Public Class FrmDisplayPic
         If Me.currentPicIndex <> 0 Then
             currentPicIndex = currentPicIndex - 1
             Dim file As String = fileOfListItem(currentPicIndex)
+            FrmMain.imgOriginal.Dispose()
             FrmMain.imgOriginal = Image.FromFile(file)
             Dim _bmp As Bitmap
             ' The copy is scaled to the box's current size, not to the image's proportions.
             _bmp = New Bitmap(FrmMain.imgOriginal, PictureBox.Size)
             PictureBox.Image = _bmp
             PictureBox.SizeMode = PictureBoxSizeMode.Zoom
+            currentImageWidth = 0
+            currentImageHeight = 0
         End If
     End Sub
 
@@ -134,11 +137,14 @@ Public Class FrmDisplayPic
         If currentPicIndex <> FrmMain.ListViewFiles.Items.Count - 1 Then
             currentPicIndex = currentPicIndex + 1
             Dim file As String = fileOfListItem(currentPicIndex)
+            FrmMain.imgOriginal.Dispose()
             FrmMain.imgOriginal = Image.FromFile(file)
             Dim _bmp As Bitmap
             _bmp = New Bitmap(FrmMain.imgOriginal, PictureBox.Size)
             PictureBox.Image = _bmp
             PictureBox.SizeMode = PictureBoxSizeMode.Zoom
+            currentImageWidth = 0
+            currentImageHeight = 0
         End If
     End Sub
 End Class

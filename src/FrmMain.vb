@@ -209,7 +209,7 @@ Public Class FrmMain
             For tmpInt = 0 To counter - 1
                 pathName = Me.ListViewFiles.SelectedItems(tmpInt).Text
                 If (pathName Like "::*") Then
-                    specialFolderNames = specialFolderNames & vbTab & filename & vbCrLf
+                    specialFolderNames = specialFolderNames & vbTab & pathName & vbCrLf
                 End If
             Next
 
@@ -400,12 +400,12 @@ Public Class FrmMain
             If (Me.defaultImgWidth = 0 And MyImgList.ImageSize.Width * 5 < 256 And _
                MyImgList.ImageSize.Height * 5 < 256) Then
                 Me.defaultImgWidth = MyImgList.ImageSize.Width * 5
-                sz.Height = Me.defaultImgWidth
+                sz.Width = Me.defaultImgWidth
             End If
             If (Me.defaultImgHeight = 0 And MyImgList.ImageSize.Width * 5 < 256 And _
                 MyImgList.ImageSize.Height * 5 < 256) Then
                 Me.defaultImgHeight = MyImgList.ImageSize.Height * 5
-                sz.Width = Me.defaultImgHeight
+                sz.Height = Me.defaultImgHeight
             End If
 
             MyImgList.ImageSize = sz
@@ -497,6 +497,7 @@ Public Class FrmMain
         Me.cmdBack.Visible = True
         Me.cmdOpen.Visible = False
 
+        If Me.PictureBoxLabel.Image IsNot Nothing Then Me.PictureBoxLabel.Image.Dispose()
         Me.PictureBoxLabel.Image = Image.FromFile(filePath)
         Me.PictureBoxLabel.SizeMode = PictureBoxSizeMode.Zoom
 
@@ -602,6 +603,7 @@ Public Class FrmMain
             Me.cmdBack.Visible = True
             Me.cmdOpen.Visible = False
 
+            If Me.PictureBoxLabel.Image IsNot Nothing Then Me.PictureBoxLabel.Image.Dispose()
             Me.PictureBoxLabel.Image = Image.FromFile(pathName)
             Me.PictureBoxLabel.SizeMode = PictureBoxSizeMode.Zoom
 
@@ -651,6 +653,7 @@ Public Class FrmMain
             Dim newfrm As WindowsApplication1.FrmDisplayPic = New WindowsApplication1.FrmDisplayPic
             newfrm.currentPicIndex = Me.ListViewFiles.SelectedItems(0).Index
             newfrm.Show()
+            If Me.imgOriginal IsNot Nothing Then Me.imgOriginal.Dispose()
             Me.imgOriginal = Image.FromFile(pathName)
 
             Dim myBitmap As Bitmap
@@ -1013,8 +1016,8 @@ Public Class FrmMain
 
     ''' <summary>
     ''' Shows the current folder, then, only when exactly one item is selected, loads that item's
-    ''' labels into dgLabels and shows its path. If the lookup throws, the method returns and the
-    ''' folder path stays in the box.
+    ''' labels into dgLabels and shows its path. If the lookup throws, its message shows, the method
+    ''' returns and the folder path stays in the box.
     ''' </summary>
     Private Sub FileView1_AfterSelectionChange(ByVal sender As System.Object, ByVal e As LogicNP.FileViewControl.FileViewEventArgs) Handles FileView1.AfterSelectionChange
 
@@ -1039,7 +1042,7 @@ Public Class FrmMain
                 findBeschreibungenAndAddToListBox(filepath)
             End If
         Catch catchException
-            'do nothing
+            MsgBox(catchException.Message)
             Return
         End Try
         Me.txtCurrentFolderPath.Text = filepath
@@ -1165,10 +1168,12 @@ Public Class FrmMain
             Return
         End If
 
-        ' The path is taken from the visible layer. In the folder view it is the first selected
-        ' item; if reading it throws, the method returns before anything is deleted.
+        ' The path is taken from the visible layer: the selected list item, or the first selected
+        ' item in the folder view. With no selected list item, or if reading the folder view's
+        ' item throws, the method returns before anything is deleted.
         If (Me.ListViewFiles.Visible = True And Me.FileView1.Visible = False) Then
-            filepath = Me.ListViewFiles.Items(0).Text
+            If (Me.ListViewFiles.SelectedItems.Count = 0) Then Return
+            filepath = Me.ListViewFiles.SelectedItems(0).Text
             Me.txtCurrentFolderPath.Text = filepath
 
         ElseIf ((Me.FileView1.Visible = True And Me.ListViewFiles.Visible = False)) Then

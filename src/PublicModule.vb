@@ -221,7 +221,7 @@ Module PublicModule
         Dim label As String
         Try
 
-
+            ClearTable("MaxLevel")
             da.Fill(ds, "MaxLevel")
             If ds.Tables("MaxLevel").Rows.Count <> 0 Then
                 ' Row 0 holds the MAX aggregate; Val turns its string form into a number, and the
@@ -430,7 +430,7 @@ Module PublicModule
 
     ''' <summary>
     ''' Labels every file under the folder with the node, recursing into subfolders; any exception
-    ''' ends processing of that folder's remaining entries without a message.
+    ''' ends processing of that folder's remaining entries and shows its message.
     ''' </summary>
     Public Sub applyLabelsToFolder(ByVal path As String, ByVal NodeID As Integer)
         Dim cdir As New System.IO.DirectoryInfo(path)
@@ -453,7 +453,7 @@ Module PublicModule
             Next
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
 
@@ -558,9 +558,9 @@ Module PublicModule
             ElseIf action = ParseActions.Count Then
                 nodecount = nodecount + 1
                 nodecount = nodecount + findNodeChildCount(node)
-                Return nodecount
             End If
         Next
+        If action = ParseActions.Count Then Return nodecount
 
 
     End Function
@@ -590,28 +590,30 @@ Module PublicModule
 
         nodecount = 0
         For Each node In tree.Nodes
-            findCheckedCountAndPopulateArrayWithCheckedIDsInTree = findCheckedCountAndPopulateArrayWithCheckedIDsInTree + 1
-            ' Each root's Tag (its ID) is added to the list; child IDs are not added here.
-            checkedArray.Add(node.Tag)
-            findCheckedCountAndPopulateArrayWithCheckedIDsInTree = findCheckedCountAndPopulateArrayWithCheckedIDsInTree + _
-            findCheckedChildCountAndPopulateArrayWithCheckedIDsInTree(node)
+            ' Each checked root's Tag (its ID) is added to the list, and its checked children below.
+            If node.Checked Then
+                nodecount = nodecount + 1
+                checkedArray.Add(node.Tag)
+            End If
+            nodecount = nodecount + _
+            findCheckedChildCountAndPopulateArrayWithCheckedIDsInTree(node, checkedArray)
         Next
         findCheckedCountAndPopulateArrayWithCheckedIDsInTree = nodecount
 
     End Function
     'finds the checkedCount as well as populates an array with all of the ids of the nodes in the treeview list
     'that are checked for the subnodes. 
-    Function findCheckedChildCountAndPopulateArrayWithCheckedIDsInTree(ByRef node As TreeNode) As Integer
+    Function findCheckedChildCountAndPopulateArrayWithCheckedIDsInTree(ByRef node As TreeNode, ByRef checkedArray As List(Of Integer)) As Integer
         Dim tmpnode As TreeNode
         If node.Nodes.Count > 0 Then
-            ' Adds the direct child count, then each child's descendant count through
-            ' findNodeChildCount.
-            findCheckedChildCountAndPopulateArrayWithCheckedIDsInTree = findCheckedChildCountAndPopulateArrayWithCheckedIDsInTree _
-            + node.Nodes.Count
-
+            ' Counts and lists each checked child, then each child's checked descendants.
             For Each tmpnode In node.Nodes
+                If tmpnode.Checked Then
+                    findCheckedChildCountAndPopulateArrayWithCheckedIDsInTree = findCheckedChildCountAndPopulateArrayWithCheckedIDsInTree + 1
+                    checkedArray.Add(tmpnode.Tag)
+                End If
                 findCheckedChildCountAndPopulateArrayWithCheckedIDsInTree = _
-                findCheckedChildCountAndPopulateArrayWithCheckedIDsInTree + findNodeChildCount(tmpnode)
+                findCheckedChildCountAndPopulateArrayWithCheckedIDsInTree + findCheckedChildCountAndPopulateArrayWithCheckedIDsInTree(tmpnode, checkedArray)
 
             Next
 

@@ -32,8 +32,8 @@ Module PublicModuleEp2
 
     ''' <summary>
     ''' Compares the node's own text exactly and returns the node on a match; otherwise each child
-    ''' is passed to findnodeWithID with the same text, and the first non-Nothing result is returned
-    ''' from a second call. With no hit the function yields Nothing.
+    ''' is searched the same way, and the first non-Nothing result is returned from a second call.
+    ''' With no hit the function yields Nothing.
     ''' </summary>
     Public Function findnodeWithText(ByRef node As TreeNode, ByVal txt As String) As TreeNode
         Dim TheNode As TreeNode
@@ -44,8 +44,8 @@ Module PublicModuleEp2
 
         If node.Nodes.Count > 0 Then
             For Each child In node.Nodes
-                If findnodeWithID(child, txt) IsNot Nothing Then
-                    Return findnodeWithID(child, txt)
+                If findnodeWithText(child, txt) IsNot Nothing Then
+                    Return findnodeWithText(child, txt)
                 End If
             Next
         End If
@@ -131,9 +131,9 @@ Module PublicModuleEp2
     End Sub
 
     ''' <summary>
-    ''' Turns Gray backgrounds back to White and leaves any other colour as it is. Each node-mode
-    ''' call covers the node and its children, then recurses on the grandchildren, so each level is
-    ''' checked once; tree mode checks the roots and recurses on their children.
+    ''' Turns Gray and Yellow backgrounds back to White and leaves any other colour as it is. Each
+    ''' node-mode call covers the node and its children, then recurses on the grandchildren, so each
+    ''' level is checked once; tree mode checks the roots and recurses on their children.
     ''' </summary>
     Public Sub UnHighlight(Optional ByRef tree As System.Windows.Forms.TreeView = Nothing, Optional ByRef TheNode As System.Windows.Forms.TreeNode = Nothing)
         Dim node As System.Windows.Forms.TreeNode
@@ -141,7 +141,7 @@ Module PublicModuleEp2
 
         If (tree IsNot Nothing) And (TheNode Is Nothing) Then
             For Each node In tree.Nodes
-                If node.BackColor = Color.Gray Then
+                If node.BackColor = Color.Gray Or node.BackColor = Color.Yellow Then
                     node.BackColor = Color.White
                 End If
             Next
@@ -156,11 +156,11 @@ Module PublicModuleEp2
         End If
 
         If (tree Is Nothing) And (TheNode IsNot Nothing) Then
-            If TheNode.BackColor = Color.Gray Then
+            If TheNode.BackColor = Color.Gray Or TheNode.BackColor = Color.Yellow Then
                 TheNode.BackColor = Color.White
             End If
             For Each node In TheNode.Nodes
-                If node.BackColor = Color.Gray Then
+                If node.BackColor = Color.Gray Or node.BackColor = Color.Yellow Then
                     node.BackColor = Color.White
                 End If
             Next

@@ -93,15 +93,19 @@ Public Class Tests
         Check(node.BackColor = Color.Yellow, "match highlighted")
         f.TreeView.SelectedNode = node
         Check(node.BackColor = Color.Gray, "selection gray")
+        f.cmdSearchLabelInTree.PerformClick()
+        f.TreeView.SelectedNode = node.PrevNode
+        Check(node.BackColor = Color.White, "highlight cleared by the next selection")
     End Sub
 
     Public Shared Sub Job07_TreeTools()
         Dim f As FrmMain = ShownMain()
-        AddLabel("Deep", AddLabel("Tools", Nothing))
+        Dim deeper As TreeNode = AddLabel("Deeper", AddLabel("Deep", AddLabel("Tools", Nothing)))
         f.TreeView.CollapseAll()
         f.cmdExpandAll.PerformClick()
         Check(findNodeInDirectChildrenOnlyWithText("Tools", f.TreeView).IsExpanded, "all expanded")
         f.cmdTree.PerformClick()
+        Check(findNodeInTree(f.TreeView, deeper.Tag) IsNot Nothing, "reloaded down to the deepest level")
         f.TreeView.SelectedNode = Nothing
         f.cmdNodeCount.PerformClick()
         Check(Said(Said.Count - 1) = "The tree has " & Rows("select * from Node where ParentID = -1 or ParentID in (select ID from Node)").Count & " nodes in total.", "node count shown")
@@ -174,6 +178,9 @@ Public Class Tests
         Check(box.Image IsNot Nothing And f.imgOriginal.Width = 64, "next: the text file shown with the placeholder")
         pic.cmdPrevious.PerformClick()
         Check(f.imgOriginal.Width = 40, "previous: the picture again")
+        Dim shown As Integer = box.Image.Width
+        pic.cmdZoomIn.PerformClick()
+        Check(box.Image.Width = CInt(shown * 1.25F), "zoomed from the size shown after a step")
         pic.Close()
         f.cmdBack.PerformClick()
     End Sub
@@ -191,6 +198,14 @@ Public Class Tests
         Answers.Enqueue("Yes")
         CallHidden(f, "cmdDeleteTag_Click", Nothing, Nothing)
         Check(f.dgLabels.Rows.Count = 0, "link removed")
+        ListedPicture("Listed twice")
+        applyLabelsToFile(f.ListViewFiles.Items(1).Text, label.Tag)
+        f.ListViewFiles.Items(0).Selected = False
+        f.ListViewFiles.Items(1).Selected = True
+        f.dgLabels.CurrentCell = f.dgLabels.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells("Label").Value = "Listed twice").Cells("Label")
+        Answers.Enqueue("Yes")
+        CallHidden(f, "cmdDeleteTag_Click", Nothing, Nothing)
+        Check(f.dgLabels.Rows.Count = 1 AndAlso f.dgLabels.Rows(0).Cells("Komplettpfad").Value = "Files -> Tagged", "the selected file's labels reloaded")
     End Sub
 
     Public Shared Sub Job13_BrowseFolders()

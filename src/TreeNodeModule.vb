@@ -5,7 +5,7 @@
 ' match, and UnHighlight sets it back to False. The database helpers reuse the shared sqlStr, da,
 ' ds, cmd and conn objects, and conn must be open before renameNode or deleteNode run
 ' ExecuteNonQuery.
-Module PublicModuleEp2
+Module TreeNodeModule
     ''' <summary>
     ''' Set to True by HighlightNodesWithTextInTree when a node matches, and reset to False at the
     ''' end of every UnHighlight call, nested ones included.

@@ -1050,14 +1050,14 @@ Public Class FrmMain
 
 #End Region
 
-    Private Sub cmdAddSameLevel_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAddAsChild.MouseHover
+    Private Sub cmdAddAsChild_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAddAsChild.MouseHover
 
         Me.txtHinweis.Text = "Add same level"
 
 
     End Sub
 
-    Private Sub cmdAddSameLevel_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAddAsChild.MouseLeave, cmdAddAsChild.MouseLeave,
+    Private Sub Buttons_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAddAsChild.MouseLeave,
                                                     cmdAddChildLevel.MouseLeave, cmdFindNode.MouseLeave, cmdTree.MouseLeave, cmdNodeCount.MouseLeave,
                                                     cmdApply.MouseLeave, cmdViewFiles.MouseLeave, cmdOpen.MouseLeave, cmdBack.MouseLeave, cmdOpenInForm.MouseLeave,
                                                     cmdExpandAll.MouseLeave, cmdSearchLabelInTree.MouseLeave, cmdRename.MouseLeave, cmdDelete.MouseLeave,

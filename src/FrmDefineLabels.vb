@@ -7,23 +7,23 @@ Public Class FrmDefineLabels
     
     Private Sub cmdAddSameLevel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddSameLevel.Click
         Dim childLevel As Integer
-        Dim myLevel As String
+        Dim newLabel As String
         Dim nIndex As Integer
-        Dim nParentLevel As String
+        Dim parentID As String
 
         Dim NewNode As TreeNode
         Dim ParentNode As TreeNode
         Dim results As Microsoft.VisualBasic.MsgBoxResult
         If Not TreeView.SelectedNode Is Nothing Then
             ParentNode = TreeView.SelectedNode
-            nParentLevel = If(TreeView.SelectedNode.Tag, "-1")
+            parentID = If(TreeView.SelectedNode.Tag, "-1")
         Else
             ' Only Yes continues; No or Cancel changes neither tree nor database.
             results = MsgBox("You have not selected any node." & vbNewLine & "Do you want to add a top level node ?", MsgBoxStyle.YesNoCancel)
             If results = vbYes Then
                 TreeView.Select()
                 ParentNode = TreeView.SelectedNode
-                nParentLevel = "-1"
+                parentID = "-1"
             Else
                 Exit Sub
             End If
@@ -40,18 +40,18 @@ Public Class FrmDefineLabels
         ' Example: a level-0 parent with three children and stored maximum 14 gives Tag "15",
         ' nIndex 3, nLevel 2, nParentLevel 1.
         childLevel = ParentNode.Level + 1
-        myLevel = txtLabel.Text
+        newLabel = txtLabel.Text
         nIndex = ParentNode.Nodes.Count
 
         Me.Tag = Val(ds.Tables("maxNodeID").Rows(0).Item(0).ToString)
         NewNode.Tag = CStr(CInt(Me.Tag + 1))
-        NewNode.Text = myLevel
+        NewNode.Text = newLabel
         ParentNode.Nodes.Add(NewNode)
         ParentNode.Expand()
         ParentNode.LastNode.BackColor = Color.LightGray
         ParentNode.LastNode.ForeColor = Color.Green
         ' Single quotes in the label are doubled so the text stays inside its SQL literal.
-        sql = "insert into node(label, nLevel, nIndex, nParentLevel, ParentID) values ('" & myLevel.Replace("'", "''") & "'," & childLevel + 1 & "," & nIndex & "," & childLevel & "," & nParentLevel & ")"
+        sql = "insert into node(label, nLevel, nIndex, nParentLevel, ParentID) values ('" & newLabel.Replace("'", "''") & "'," & childLevel + 1 & "," & nIndex & "," & childLevel & "," & parentID & ")"
         cmd.CommandText = sql
         cmd.Connection = conn
         cmd.ExecuteNonQuery()

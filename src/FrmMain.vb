@@ -366,9 +366,9 @@ Public Class FrmMain
     ''' </summary>
     Public Sub fillListView(ByVal theListView As ListView, ByVal tableName As String)
         Dim answer As DialogResult
-        Dim filename, fileID, fileExtension, filesDontexis As String
+        Dim filename, fileID, fileExtension, filesDontExist As String
         Dim failCounter As Integer = 0
-        Dim arrFilesDontExist(), filesdontExist As String
+        Dim arrFilesDontExist() As String
         ' Items.Clear, then ListView.Clear (which also drops columns) and the image list clear, so
         ' the image index i below starts at 0 in step with the item index.
         theListView.Items.Clear()
@@ -440,7 +440,7 @@ Public Class FrmMain
                 ElseIf (Not System.IO.File.Exists(filename)) Then
                     arrFilesDontExist(failCounter) = filename
                     failCounter += 1
-                    filesDontexis = filesDontexis & filename & vbCrLf
+                    filesDontExist = filesDontExist & filename & vbCrLf
                 End If
 
             Next
@@ -451,7 +451,7 @@ Public Class FrmMain
             If (failCounter > 0) Then
                 My.Forms.FrmMsgFilesDontExist.Label1.Text = failCounter & " files under this label dont exist anymore or have been renamed or moved to another location" & vbCrLf _
                 & "In order to see the files that do not exist anymore, please click the Details button"
-                My.Forms.FrmMsgFilesDontExist.txtFilenames.Text = filesDontexis
+                My.Forms.FrmMsgFilesDontExist.txtFilenames.Text = filesDontExist
                 My.Forms.FrmMsgFilesDontExist.ShowDialog()
             End If
 
@@ -476,13 +476,13 @@ Public Class FrmMain
         End If
 
         Dim filePath As String
-        Dim fileexTansion As String
+        Dim fileExtension As String
         ' Text is the full path, so getFileExtension and Image.FromFile work on it directly.
         filePath = Me.ListViewFiles.SelectedItems(0).Text
 
-        fileexTansion = getFileExtension(filePath)
+        fileExtension = getFileExtension(filePath)
 
-        If (Not FindInstringArray(extensions, fileexTansion)) Then
+        If (Not FindInstringArray(extensions, fileExtension)) Then
             Return
         End If
 
@@ -768,7 +768,7 @@ Public Class FrmMain
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
 
         Dim answer As DialogResult
-        Dim chidCounter, checkedCount As Integer
+        Dim childCounter, checkedCount As Integer
         Dim id As String
         Dim message(4), deletedNodeList As String
         Dim nodeToReturnTo As TreeNode
@@ -808,13 +808,13 @@ Public Class FrmMain
 
         da.SelectCommand.CommandText = sqlStr
         da.Fill(ds, "NodesToDelete")
-        chidCounter = ds.Tables("NodesToDelete").Rows.Count
-        If Not chidCounter = 0 Then
+        childCounter = ds.Tables("NodesToDelete").Rows.Count
+        If Not childCounter = 0 Then
 
             message(0) = "Der ausgewählte Knoten : "
             message(1) = Me.TreeView.SelectedNode.Text
             message(2) = " hat mindestens "
-            message(3) = chidCounter
+            message(3) = childCounter
             message(4) = " Knoten unter sich." & vbCrLf & "Jeder dieser Knoten kann mehrere unterknoten haben." & vbCrLf & "Möchten Sie der ausgewählte Knote noch imeer löschen ?"
 
             answer = MsgBox(message(0) & message(1) & message(2) & message(3) & message(4), MsgBoxStyle.YesNoCancel)

@@ -211,7 +211,7 @@ Module PublicModule
     ''' 1 finds B and adds C, then level 2 finds C and adds nothing.
     ''' </summary>
     Sub populateTree(ByVal treeview As TreeView)
-        Dim nodeName As String
+        Dim nodeID As String
         Dim maxLevel, i As Integer
         Dim node As TreeNode
         treeview.Nodes.Clear()
@@ -251,9 +251,9 @@ Module PublicModule
                 If tmpDr.Item("nLevel").ToString() = 0 Then
                     node = New TreeNode
 
-                    nodeName = tmpDr.Item("ID").ToString()
+                    nodeID = tmpDr.Item("ID").ToString()
                     label = tmpDr.Item("Label").ToString()
-                    node.Tag = nodeName
+                    node.Tag = nodeID
                     node.Text = label
                     treeview.Nodes.Add(node)
                     populateNode(node)
@@ -261,14 +261,14 @@ Module PublicModule
             Next
             'Add the rest of the nodes until we get to the max level that the table contains. 
             For i = 1 To maxLevel
-                For Each tmpdr In ds.Tables("nodes").Rows
+                For Each tmpDr In ds.Tables("nodes").Rows
                     If tmpDr.Item("nLevel").ToString() = i Then
-                        nodeName = tmpDr.Item("ID").ToString()
+                        nodeID = tmpDr.Item("ID").ToString()
                         label = tmpDr.Item("Label").ToString()
                         ' Each root subtree is searched for the row's ID, and a node is populated
                         ' only where a match is found.
                         For Each node In treeview.Nodes
-                            node = findnodeWithID(node, nodeName)
+                            node = findnodeWithID(node, nodeID)
                             If Not node Is Nothing Then
                                 populateNode(node)
                             End If
@@ -291,7 +291,7 @@ Module PublicModule
         da.SelectCommand.CommandText = "SELECT * FROM Node where parentid = " & node.Tag & " order by nLevel, nIndex, nParentLevel, nParentIndex"
         Dim tmpdr As DataRow
 
-        Dim nodeName As String
+        Dim nodeID As String
         Dim label As String
         Dim tmpNode As TreeNode
         Dim rowCount As Integer
@@ -307,9 +307,9 @@ Module PublicModule
             If rowCount <> 0 Then
                 For Each tmpdr In ds.Tables("nodesTmp").Rows
                     tmpNode = New TreeNode
-                    nodeName = tmpdr.Item("ID").ToString()
+                    nodeID = tmpdr.Item("ID").ToString()
                     label = tmpdr.Item("Label").ToString()
-                    tmpNode.Tag = nodeName
+                    tmpNode.Tag = nodeID
                     tmpNode.Text = label
                     ' Children are appended in the query's order, so sibling order follows nIndex
                     ' within a level.
@@ -368,12 +368,12 @@ Module PublicModule
         tmpID = tag
         mypath = ""
         Do While i <= 100
-            If Not ds.Tables("TmpparentID") Is Nothing Then
+            If Not ds.Tables("TmpParentID") Is Nothing Then
                 'if there is a prevoius table cleared out so the new count will be accurate.
-                ds.Tables("TmpparentID").Rows.Clear()
+                ds.Tables("TmpParentID").Rows.Clear()
 
             End If
-            sqlStr = "select ID, parentID, Label from Node where ID = " & "" & tmpID & ""
+            sqlStr = "select ID, parentID, Label from Node where ID = " & tmpID
             da.SelectCommand.CommandText = sqlStr
             da.Fill(ds, "TmpParentID")
             If ds.Tables("TmpParentID").Rows.Count > 0 Then

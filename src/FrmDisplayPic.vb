@@ -71,9 +71,7 @@ Public Class FrmDisplayPic
         currentImageWidth = currentImageWidth * zoomingFactor
         currentImageHeight = currentImageHeight * zoomingFactor
 
-        Dim _bmp As Bitmap
-        _bmp = New Bitmap(FrmMain.imgOriginal, currentImageWidth, currentImageHeight)
-        Return _bmp
+        Return New Bitmap(FrmMain.imgOriginal, currentImageWidth, currentImageHeight)
     End Function
 
 
@@ -122,10 +120,8 @@ Public Class FrmDisplayPic
             Dim file As String = fileOfListItem(currentPicIndex)
             FrmMain.imgOriginal.Dispose()
             FrmMain.imgOriginal = Image.FromFile(file)
-            Dim _bmp As Bitmap
             ' The copy is scaled to the box's current size, not to the image's proportions.
-            _bmp = New Bitmap(FrmMain.imgOriginal, PictureBox.Size)
-            PictureBox.Image = _bmp
+            PictureBox.Image = New Bitmap(FrmMain.imgOriginal, PictureBox.Size)
             PictureBox.SizeMode = PictureBoxSizeMode.Zoom
             currentImageWidth = 0
             currentImageHeight = 0
@@ -139,9 +135,7 @@ Public Class FrmDisplayPic
             Dim file As String = fileOfListItem(currentPicIndex)
             FrmMain.imgOriginal.Dispose()
             FrmMain.imgOriginal = Image.FromFile(file)
-            Dim _bmp As Bitmap
-            _bmp = New Bitmap(FrmMain.imgOriginal, PictureBox.Size)
-            PictureBox.Image = _bmp
+            PictureBox.Image = New Bitmap(FrmMain.imgOriginal, PictureBox.Size)
             PictureBox.SizeMode = PictureBoxSizeMode.Zoom
             currentImageWidth = 0
             currentImageHeight = 0

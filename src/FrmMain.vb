@@ -113,12 +113,6 @@ Public Class FrmMain
     ''' </summary>
     Private Sub cmdNodeCount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNodeCount.Click
 
-        Dim myEnum As IEnumerator
-
-        myEnum = Me.TreeView.Nodes.GetEnumerator
-        Dim level As Integer
-
-
         If (Me.TreeView.SelectedNode Is Nothing) Then
             MsgBox("The tree has " & findNodeCountInTree(Me.TreeView) & " nodes in total.")
         Else
@@ -134,10 +128,6 @@ Public Class FrmMain
     Private Sub cmdFindNode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFindNode.Click
 
         MsgBox(Me.TreeView.Nodes.Count)
-
-        Dim item As ListItem
-        Dim filename As String
-        Dim myEnum As IEnumerator
 
     End Sub
 
@@ -176,9 +166,9 @@ Public Class FrmMain
         Dim item As ListItem
         Dim filename As String
         Dim myEnum As IEnumerator
-        Dim fileList(), filenames, specialFolderNames As String
+        Dim filenames, specialFolderNames As String
         Dim checkedIDsArray As New List(Of Integer)
-        Dim i, tmpInt As Integer
+        Dim tmpInt As Integer
         Dim pathName As String
 
 
@@ -650,15 +640,13 @@ Public Class FrmMain
             End If
 
             pathName = Me.ListViewFiles.SelectedItems(0).Text
-            Dim newfrm As WindowsApplication1.FrmDisplayPic = New WindowsApplication1.FrmDisplayPic
+            Dim newfrm As New FrmDisplayPic
             newfrm.currentPicIndex = Me.ListViewFiles.SelectedItems(0).Index
             newfrm.Show()
             If Me.imgOriginal IsNot Nothing Then Me.imgOriginal.Dispose()
             Me.imgOriginal = Image.FromFile(pathName)
 
-            Dim myBitmap As Bitmap
-            myBitmap = New Bitmap(Me.imgOriginal, newfrm.PictureBox.Size)
-            newfrm.PictureBox.Image = myBitmap
+            newfrm.PictureBox.Image = New Bitmap(Me.imgOriginal, newfrm.PictureBox.Size)
             newfrm.PictureBox.SizeMode = PictureBoxSizeMode.Zoom
 
         End If
@@ -682,9 +670,9 @@ Public Class FrmMain
         ElseIf (Me.TreeView.SelectedNode Is Nothing) Then
             MsgBox("Please select a node which you want to rename", MsgBoxStyle.Exclamation)
         Else
-            answer = MsgBox("Are you sure you want to rename the node: " & Me.TreeView.SelectedNode.Text & " to " & Trim(e.Label.ToString), MsgBoxStyle.YesNoCancel)
+            answer = MsgBox("Are you sure you want to rename the node: " & Me.TreeView.SelectedNode.Text & " to " & Trim(e.Label), MsgBoxStyle.YesNoCancel)
             If (answer = MsgBoxResult.Yes) Then
-                renameNode(CInt(Me.TreeView.SelectedNode.Tag), Trim(e.Label.ToString))
+                renameNode(CInt(Me.TreeView.SelectedNode.Tag), Trim(e.Label))
             End If
         End If
 
@@ -696,12 +684,8 @@ Public Class FrmMain
     ''' </summary>
     Private Sub TreeView_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView.AfterSelect
 
-        Dim label As String
-
-
         UnHighlight(Me.TreeView, Nothing)
 
-        label = Me.TreeView.SelectedNode.Text
         Me.TreeView.SelectedNode.BackColor = Color.Gray
         Me.lastNodeInFocus = Me.TreeView.SelectedNode
 
@@ -770,16 +754,11 @@ Public Class FrmMain
         Dim answer As DialogResult
         Dim childCounter, checkedCount As Integer
         Dim id As String
-        Dim message(4), deletedNodeList As String
-        Dim nodeToReturnTo As TreeNode
+        Dim message(4) As String
 
         If (Me.TreeView.SelectedNode Is Nothing) Then
             MsgBox("Bitte selektieren Sie der Knoten der Sie löschen möchten.", MsgBoxStyle.Exclamation)
             Return
-        End If
-
-        If (Not Me.TreeView.SelectedNode.Parent Is Nothing) Then
-            nodeToReturnTo = Me.TreeView.SelectedNode.Parent
         End If
 
         checkedCount = findNoOfCheckedLabels(Me.TreeView)
@@ -955,7 +934,7 @@ Public Class FrmMain
     ''' </summary>
     Private Sub FileView1_AfterFill(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileView1.AfterFill
         Dim i As Integer
-        Dim curFolder, tmpStr As String
+        Dim curFolder As String
 
         ' A fill caused by the back or forward buttons is not recorded; both flags are cleared so
         ' the next ordinary navigation is recorded again.
@@ -981,8 +960,7 @@ Public Class FrmMain
             Me.directoryPaths(directoryPathsPointer) = curFolder
 
         Else
-            tmpStr = Me.directoryPaths(directoryPathsPointer).ToString
-            If (Me.directoryPaths(directoryPathsPointer).ToString = curFolder) Then
+            If (Me.directoryPaths(directoryPathsPointer) = curFolder) Then
 
             Else
                 If (Me.directoryPathsPointer < Me.directoryPathsHistoryLimit) Then
@@ -1101,7 +1079,6 @@ Public Class FrmMain
         ' The ID columns are hidden but kept in the table, because cmdDeleteTag reads fileID and
         ' nodeID from the current row.
         Me.dgLabels.Columns.Item("ID").Visible = False
-        Me.dgLabels.Columns.Item("ID").Visible = False
         Me.dgLabels.Columns.Item("fileID").Visible = False
         Me.dgLabels.Columns.Item("nodeID").Visible = False
 
@@ -1156,11 +1133,8 @@ Public Class FrmMain
     Private Sub cmdDeleteTag_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDeleteTag.Click
 
         Dim item As ListItem
-        Dim answer As DialogResult
         Dim filepath, fileID, nodeID, id As String
         Dim myEnum As IEnumerator
-        Dim message(4), deletedNodeList As String
-        Dim nodeToReturnTo As TreeNode
         Dim catchException As Exception
 
         If (Me.dgLabels.CurrentRow Is Nothing) Then
@@ -1283,7 +1257,7 @@ Public Class FrmMain
 
         Dim newNode As TreeNode
         Dim answer As DialogResult
-        Dim nIndex, nParentLevel, nLevel As Integer
+        Dim nIndex, nLevel As Integer
         Dim id, parentID, nodeCompletePath, identitySql As String
         Dim label As String
 

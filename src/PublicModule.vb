@@ -70,7 +70,7 @@ Module PublicModule
 #End Region
 
 
-#Region "Initialitation of the connection to the Database"
+#Region "Initialization of the connection to the Database"
     Sub openConnection()
         'It is wise always to close the connection after you
         'have used it. 
@@ -158,12 +158,12 @@ Module PublicModule
             Return ds.Tables("fileID").Rows(0).Item(0).ToString
         End If
     End Function
-#Region " Affect  Files Function: Create and get file ID"
+#Region "Affect Files Function: Create and get file ID"
     'Creates the file entry and then calls the getFileID to 
     'return the new id of the file.
     Function createAndGetFileID(ByVal path As String) As Integer
         sqlStr = "insert into file(filepath) values (?)"
-        cmd.CommandText() = sqlStr
+        cmd.CommandText = sqlStr
         cmd.Connection = conn
         cmd.Parameters.Clear()
         cmd.Parameters.AddWithValue("@filepath", If(path, ""))
@@ -196,7 +196,7 @@ Module PublicModule
         'this maping.
 
         sqlStr = "Insert into filenode (fileID, nodeID) values (" & fileID & "," & nodeID & ")"
-        cmd.CommandText() = sqlStr
+        cmd.CommandText = sqlStr
         cmd.Connection = conn
         ' Runs on the shared cmd and conn, so the connection must already be open.
         cmd.ExecuteNonQuery()
@@ -467,7 +467,7 @@ Module PublicModule
         ' repeating the call on the same file and node adds nothing.
         If applyLabelExists(nodeID, fileID) = False And Not path Like "::*" Then
             sqlStr = "Insert into fileNode(nodeID, fileID) values (" & nodeID & "," & fileID & ")"
-            cmd.CommandText() = sqlStr
+            cmd.CommandText = sqlStr
             cmd.Connection = conn
             cmd.ExecuteNonQuery()
         Else
@@ -540,7 +540,7 @@ Module PublicModule
     End Function
 #End Region
 
-#Region "Parse Tree , find nodes and cuntes"
+#Region "Parse Tree, find nodes and counts"
     'Parses and returns the tree based on the action passed to the method.
     'Action 1 counts the checked nodes in the checkedCount variable
     'Action 2 finds the number of nodes in the treeview. 

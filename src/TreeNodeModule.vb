@@ -19,10 +19,10 @@ Module TreeNodeModule
     ''' </summary>
     Public Function findNodeWithTextInTree(ByRef tree As System.Windows.Forms.TreeView, ByVal txt As String) As System.Windows.Forms.TreeNode
         Dim TheNode As System.Windows.Forms.TreeNode
-        Dim node_to_search As System.Windows.Forms.TreeNode
+        Dim rootNode As System.Windows.Forms.TreeNode
 
-        For Each node_to_search In tree.Nodes
-            TheNode = findnodeWithText(node_to_search, txt)
+        For Each rootNode In tree.Nodes
+            TheNode = findnodeWithText(rootNode, txt)
             If TheNode IsNot Nothing Then
                 Return TheNode
             End If
@@ -36,7 +36,6 @@ Module TreeNodeModule
     ''' With no hit the function yields Nothing.
     ''' </summary>
     Public Function findnodeWithText(ByRef node As TreeNode, ByVal txt As String) As TreeNode
-        Dim TheNode As TreeNode
         Dim child As TreeNode
         If node.Text = txt Then
             Return node

@@ -31,7 +31,7 @@ Module UsefulModule
         Dim exten As String
         For Each exten In extensions
             If (exten IsNot Nothing) Then
-                If exten.ToLower.ToString = extension.ToLower.ToString Then
+                If exten.ToLower = extension.ToLower Then
                     Return True
                 End If
             End If
@@ -50,7 +50,7 @@ Module UsefulModule
         Dim i As Integer
         Dim i2 As Integer
 
-        'Rem if path is actually a directory...
+        ' if path is actually a directory...
         If IsFolderNotFile(filepath) = True Then
             Return "FOLDER"
         End If
@@ -62,7 +62,7 @@ Module UsefulModule
         i = filename.LastIndexOf(".")
 
         If i <> -1 Then
-            'Rem file does have something in extension...
+            ' file does have something in extension...
             fileextension = filename.Substring(i + 1, filename.Length - i - 1)
         End If
 
@@ -78,7 +78,7 @@ Module UsefulModule
         If System.IO.Directory.Exists(path) = True And System.IO.File.Exists(path) = False Then
             Return True
         Else
-            'rem must be a file then ...
+            ' must be a file then ...
         End If
     End Function
 

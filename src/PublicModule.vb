@@ -343,12 +343,13 @@ Module PublicModule
             Return node
         Else
             If node.Nodes.Count > 0 Then
-                Dim tmpNode As TreeNode
+                Dim tmpNode, foundNode As TreeNode
                 For Each tmpNode In node.Nodes
 
-                    If Not findnodeWithID(tmpNode, tag) Is Nothing Then
+                    foundNode = findnodeWithID(tmpNode, tag)
+                    If Not foundNode Is Nothing Then
 
-                        Return findnodeWithID(tmpNode, tag)
+                        Return foundNode
 
                     End If
 

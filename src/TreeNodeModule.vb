@@ -32,10 +32,11 @@ Module TreeNodeModule
 
     ''' <summary>
     ''' Compares the node's own text exactly and returns the node on a match; otherwise each child
-    ''' is searched the same way, and the first non-Nothing result is returned from a second call.
-    ''' With no hit the function yields Nothing.
+    ''' is searched the same way, and the first non-Nothing result is returned. With no hit the
+    ''' function yields Nothing.
     ''' </summary>
     Public Function findnodeWithText(ByRef node As TreeNode, ByVal txt As String) As TreeNode
+        Dim TheNode As TreeNode
         Dim child As TreeNode
         If node.Text = txt Then
             Return node
@@ -43,8 +44,9 @@ Module TreeNodeModule
 
         If node.Nodes.Count > 0 Then
             For Each child In node.Nodes
-                If findnodeWithText(child, txt) IsNot Nothing Then
-                    Return findnodeWithText(child, txt)
+                TheNode = findnodeWithText(child, txt)
+                If TheNode IsNot Nothing Then
+                    Return TheNode
                 End If
             Next
         End If
